@@ -23,6 +23,7 @@ Namespace cntFkeyPanel86
 
         Public Sub New()
             Size = New Size(799, 99)
+            CausesValidation = False             'キーを押しても入力チェックで止めない
             BackColor = Color.FromArgb(224, 224, 224)
             lblMsg.SetBounds(2, 2, 560, 20)
             lblMsg.ForeColor = Color.Red
@@ -36,6 +37,7 @@ Namespace cntFkeyPanel86
                 btnKey(i) = New Button
                 btnKey(i).SetBounds(2 + ((i - 1) Mod 12) * 66, 26 + ((i - 1) \ 12) * 36, 64, 34)
                 btnKey(i).TabStop = False
+                btnKey(i).CausesValidation = False
                 AddHandler btnKey(i).Click, Sub() cntFkey_Down_Chk(intKey)
                 Controls.Add(btnKey(i))
             Next
