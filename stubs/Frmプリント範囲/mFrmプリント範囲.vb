@@ -224,8 +224,7 @@ Namespace Frmプリント範囲
 
         ''' <summary>Builds one radio or check group: its GroupBox and the items of the definition.</summary>
         Private Sub subGroup作成(ByVal udt As ボックス項目Data, ByVal intG As Integer, ByVal objItem(,) As ButtonBase)
-            Dim gbx As New GroupBox With {.Text = udt.mstrGbxNm.Trim, .Visible = udt.mintFlag <> 0,
-                                          .TabIndex = mtxt順序.Count + intG}
+            Dim gbx As New GroupBox With {.Text = udt.mstrGbxNm.Trim, .Visible = udt.mintFlag <> 0, .TabIndex = Controls.Count}
             gbx.SetBounds(udt.mintLocationX, udt.mintLocationY, udt.mintSizeWidth, udt.mintSizeHeight)
             Controls.Add(gbx)
             For intN As Integer = 1 To 8
