@@ -14,7 +14,9 @@ Public Module TestHost
     Public ReadOnly lstMsg As New List(Of String)
     Private WithEvents tmrAnswer As System.Windows.Forms.Timer
 
-    Sub New()
+    ''' <summary>Starts the UI thread on first use (not in the module's initializer, which the thread needs).</summary>
+    Private Sub subStartUi()
+        If ctlUi IsNot Nothing Then Return
         Dim objReady As New ManualResetEvent(False)
         Dim thr As New Thread(Sub()
                                   ctlUi = New Control
@@ -32,6 +34,7 @@ Public Module TestHost
 
     ''' <summary>Runs act on the UI thread and rethrows what it throws.</summary>
     Public Sub OnUi(ByVal act As Action)
+        subStartUi()
         Dim exErr As Exception = Nothing
         ctlUi.Invoke(New MethodInvoker(Sub()
                                            Try
