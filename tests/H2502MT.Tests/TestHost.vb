@@ -12,6 +12,7 @@ Public Module TestHost
     Private ctlUi As Control
     Private ReadOnly lstAnswer As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     Public ReadOnly lstMsg As New List(Of String)
+    Private exAnswer As Exception
     Private WithEvents tmrAnswer As System.Windows.Forms.Timer
 
     ''' <summary>Starts the UI thread on first use (not in the module's initializer, which the thread needs).</summary>
@@ -36,14 +37,17 @@ Public Module TestHost
     Public Sub OnUi(ByVal act As Action)
         subStartUi()
         Dim exErr As Exception = Nothing
-        ctlUi.Invoke(New MethodInvoker(Sub()
+        exAnswer = Nothing
+        Dim ar = ctlUi.BeginInvoke(New MethodInvoker(Sub()
                                            Try
                                                act()
                                            Catch ex As Exception
                                                exErr = ex
                                            End Try
                                        End Sub))
+        If Not ar.AsyncWaitHandle.WaitOne(180000) Then Throw New TimeoutException("The program did not return.")
         lstAnswer.Clear()
+        If exErr Is Nothing Then exErr = exAnswer
         If exErr IsNot Nothing Then Throw New Exception(exErr.ToString(), exErr)
     End Sub
 
@@ -63,13 +67,22 @@ Public Module TestHost
     End Sub
 
     Private Sub tmrAnswer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrAnswer.Tick
-        Dim frmTop As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
+        Dim frmTop As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso f.Enabled)
         If frmTop Is Nothing Then Return
         Dim intI As Integer = lstAnswer.FindIndex(Function(a) a.Key.IsInstanceOfType(frmTop))
         If intI < 0 Then Return
         Dim act = lstAnswer(intI).Value
         lstAnswer.RemoveAt(intI)
-        act(frmTop)
+        ' Run outside the tick: Mono does not tick a timer again while its handler runs, and the
+        ' answer may open dialogs of its own.
+        ctlUi.BeginInvoke(New MethodInvoker(Sub()
+                                                Try
+                                                    act(frmTop)
+                                                Catch ex As Exception
+                                                    If exAnswer Is Nothing Then exAnswer = ex
+                                                    frmTop.Close()
+                                                End Try
+                                            End Sub))
     End Sub
 
     ''' <summary>Calls a private method of the program's form.</summary>
@@ -89,13 +102,13 @@ Public Module TestHost
     End Property
 
     ''' <summary>New shared objects and forms, as when the program starts, then Load.</summary>
-    Public Function StartProgram(Optional ByVal blnKeepDefinitions As Boolean = False) As mFrmH2502MT
+    Public Function StartProgram(Optional ByVal blnKeepDefinitions As Boolean = False, Optional ByVal objCommDB As NnsCommDB.clsCommDB = Nothing) As mFrmH2502MT
         IO.Directory.CreateDirectory(IniDir)
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "INI", NnsCommDB.clsCommDB.INI_FILE.Substring(5)),
                      IO.Path.Combine(IniDir, NnsCommDB.clsCommDB.INI_FILE.Substring(5)), True)
         If Not blnKeepDefinitions Then IO.File.Delete(DefinitionFile)
         lstMsg.Clear()
-        gobjCommDB = New NnsCommDB.clsCommDB
+        gobjCommDB = If(objCommDB, New NnsCommDB.clsCommDB)
         mcnnMate = New Npgsql.NpgsqlConnection
         gobjTenpo = New NnsMaster.clsMaster : gobjDbnri = New NnsMaster.clsMaster : gobjBunri = New NnsMaster.clsMaster
         gobjBumon = New NnsMaster.clsMaster : gobjTanto = New NnsMaster.clsMaster : gobjRegmf = New NnsMaster.clsMaster
@@ -118,6 +131,54 @@ Public Module TestHost
             Return IO.Path.Combine(IniDir, "H2502MT_品番ABC分析.xml")
         End Get
     End Property
+
+    ''' <summary>
+    ''' Starts the program and shows the criteria screen: OK on the store list, then criteria (the
+    ''' user's entries and keys), then F1. Within criteria, an F12 that opens the analysis screen
+    ''' hands it to analysis, which returns with F1.
+    ''' </summary>
+    Public Function RunProgram(ByVal criteria As Action(Of Frmプリント範囲.mFrmプリント範囲),
+                               Optional ByVal analysis As Action(Of FrmH2502MT_分析表示) = Nothing,
+                               Optional ByVal objCommDB As NnsCommDB.clsCommDB = Nothing) As mFrmH2502MT
+        Dim frm = StartProgram(False, objCommDB)
+        Answer(Of Frmプリント範囲.Frm店舗選択)(Sub(f) f.btnOK.PerformClick())
+        Answer(Of Frmプリント範囲.mFrmプリント範囲)(Sub(f)
+                                                         If analysis IsNot Nothing Then AnswerAnalysis(analysis)
+                                                         criteria(f)
+                                                         f.CntFP.cntFkey_Down_Chk(1)
+                                                     End Sub)
+        CallPrivate(frm, "FrmH2502MT_Shown", frm, EventArgs.Empty)
+        Return frm
+    End Function
+
+    ''' <summary>The next analysis screen is handed to act, then F1 returns from it.</summary>
+    Public Sub AnswerAnalysis(ByVal act As Action(Of FrmH2502MT_分析表示))
+        Answer(Of FrmH2502MT_分析表示)(Sub(a)
+                                           act(a)
+                                           a.CntFP1.cntFkey_Down_Chk(1)
+                                       End Sub)
+    End Sub
+
+    ''' <summary>Types a date in 対象日付 and presses F12, as a user starts a run.</summary>
+    Public Sub RunOn(ByVal c As Frmプリント範囲.mFrmプリント範囲, ByVal strDate As String)
+        c.txt日付From.Text = strDate
+        c.fnc入力チェック(3, False)
+        c.CntFP.cntFkey_Down_Chk(12)
+    End Sub
+
+    ''' <summary>The zone counts on the analysis screen, zones 1 to 16.</summary>
+    Public Function ZoneCounts(ByVal a As FrmH2502MT_分析表示) As Integer()
+        Return Enumerable.Range(1, 16).Select(Function(i) CInt(a.Controls("btn" & Format(i, "00")).Text)).ToArray()
+    End Function
+
+    ''' <summary>The common object with the save dialog answered by strFile ("" cancels).</summary>
+    Public Class TestCommDB
+        Inherits NnsCommDB.clsCommDB
+        Public strFile As String = ""
+        Protected Overrides Function fncSaveDialog() As String
+            Return strFile
+        End Function
+    End Class
 
     ''' <summary>Runs one statement on the sample database.</summary>
     Public Sub ExecSql(ByVal strSql As String)
