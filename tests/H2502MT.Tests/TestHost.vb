@@ -85,10 +85,11 @@ Public Module TestHost
                                             End Sub))
     End Sub
 
-    ''' <summary>Calls a private method of the program's form.</summary>
+    ''' <summary>Calls a private method of the program's object (or, given a Type, a shared one).</summary>
     Public Function CallPrivate(ByVal obj As Object, ByVal strName As String, ByVal ParamArray objArgs() As Object) As Object
         Try
-            Return obj.GetType().GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(obj, objArgs)
+            Dim typ As Type = If(TypeOf obj Is Type, CType(obj, Type), obj.GetType())
+            Return typ.GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static).Invoke(If(TypeOf obj Is Type, Nothing, obj), objArgs)
         Catch ex As TargetInvocationException
             Throw ex.InnerException
         End Try
