@@ -6,9 +6,10 @@ root=$(cd "$(dirname "$0")/.." && pwd)
 bash "$root/src/db/start-db.sh"
 bash "$root/stubs/printer/start-cups.sh"
 export DISPLAY=${H2502MT_TEST_DISPLAY:-:97} MONO_IOMAP=all
-if ! xdpyinfo >/dev/null 2>&1 && ! [ -e "/tmp/.X11-unix/X${DISPLAY#:}" ]; then
+if ! xdpyinfo >/dev/null 2>&1; then
+  rm -f "/tmp/.X${DISPLAY#:}-lock" "/tmp/.X11-unix/X${DISPLAY#:}"
   Xvfb "$DISPLAY" -screen 0 1280x1024x24 >/dev/null 2>&1 &
-  sleep 2
+  for _ in $(seq 1 20); do xdpyinfo >/dev/null 2>&1 && break; sleep 0.5; done
 fi
 log=$(mktemp)
 set +e
