@@ -1,7 +1,5 @@
 ' Stand-in for the maker's common DB library (NnsCommDB): init settings, connection, server date,
 ' messages, the save dialog and the CSV writer. Written for this project against PostgreSQL.
-Imports System.IO
-Imports System.Xml.Serialization
 
 Namespace NnsCommDB
 

@@ -1,8 +1,6 @@
 ' Stand-in for the maker's fetch form (Frm集計明細.mFrm集計明細): shown as a dialog, it builds one
 ' parameterised SELECT from the parameters the program set after subPara_new, runs it on gcnnMate,
 ' fills gudtOutTable_1 and closes. Cancel, or a failed query, sets gblnCancel.
-Imports System.Text
-Imports System.Threading.Tasks
 
 Namespace Frm集計明細
 
