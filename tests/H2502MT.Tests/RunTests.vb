@@ -77,4 +77,21 @@ Public Class RunTests
         Assert.Equal({"該当するデータがありません。"}, lstMsg)
         Assert.False(blnShown)
     End Sub
+    <Fact>
+    Public Sub Switch999_330_GroupsAndNamesBySupplier()
+        Try
+            OnUi(Sub()
+                     StartProgram()
+                     ExecSql("UPDATE sname SET value1 = 1 WHERE kaisya = 1 AND main = 999 AND sub = 330")
+                     RunProgram(Sub(c) RunOn(c, "2026/11/30"), Sub(a) a.Refresh())
+                 End Sub)
+        Finally
+            ExecSql("UPDATE sname SET value1 = 0 WHERE kaisya = 1 AND main = 999 AND sub = 330")
+        End Try
+        Assert.Equal(1, gintSwitchMakerSiire)
+        ' A-001 (brand 101) is bought from 東京商事 (501), B-001 (brand 102) from 大阪繊維 (502).
+        Dim rowA = gdtbMain.Select("MAKER = 501 AND HINBAN = 'A-001'")(0)
+        Assert.Equal({"東京商事", 100D}, {rowA("MNAME"), rowA("U_KOSU")})
+        Assert.Equal("大阪繊維", gdtbMain.Select("MAKER = 502 AND HINBAN = 'B-001'")(0)("MNAME"))
+    End Sub
 End Class
