@@ -254,7 +254,6 @@ Public Class mFrmRptPrint
     Private Shared Function fncPage_Draw(cnv As clsCanvas, intPage As Integer) As Integer
         Dim lstRow As List(Of DataRow) = fnc対象行()
         Dim intRows As Integer = fncPage_Rows()
-        Dim intPageMax As Integer = Math.Max(1, CInt(Math.Ceiling(lstRow.Count / intRows)))
         Dim sngRowH As Single = fncRow_Height()
         Dim sngLeft As Single = msngMargin
         Dim sngW() As Single
@@ -300,7 +299,7 @@ Public Class mFrmRptPrint
         cnv.subLine(msngMargin, msngBodyTop + intCount * sngRowH, msngPageW - msngMargin, msngBodyTop + intCount * sngRowH)
 
         '// 頁
-        cnv.subText(intPage & " / " & intPageMax, 9, 0, msngPageH - msngMargin - 12, msngPageW, StringAlignment.Center)
+        cnv.subText(intPage & " / " & fncPage_Count(), 9, 0, msngPageH - msngMargin - 12, msngPageW, StringAlignment.Center)
 
         Return intCount
 
