@@ -5,9 +5,24 @@ Namespace My
         ''' could not end the program. It is enabled once the criteria screen's ShowDialog has ended
         ''' (its handle is destroyed then), so that the host's Close after ShowDialog ends the program;
         ''' a Close inside the criteria's modal loop would leave Mono's main loop waiting.
+        ''' For the same cause a definition file that does not parse could not end the program: Load
+        ''' shows message 90 and asks Close, and Mono went on to Shown. The host is enabled for its Load,
+        ''' so that this Close takes effect (FormClosed saves the settings and closes the database);
+        ''' then the program ends at once, as Load ends it when the common start fails, since Mono
+        ''' would still run the rest of Load and Shown on the objects FormClosed has released.
         ''' </summary>
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As ApplicationServices.StartupEventArgs) Handles Me.Startup
             AddHandler gFrmプリント範囲.HandleDestroyed, Sub() Global.H2502MT.mFrmH2502MT.Enabled = True
+            Dim frmHost = Global.H2502MT.mFrmH2502MT
+            Dim subEnd As FormClosedEventHandler = Sub(s, ev)
+                                                       End
+                                                   End Sub
+            frmHost.Enabled = True
+            AddHandler frmHost.FormClosed, subEnd
+            AddHandler frmHost.Load, Sub()
+                                         RemoveHandler frmHost.FormClosed, subEnd
+                                         frmHost.Enabled = False
+                                     End Sub
         End Sub
     End Class
 End Namespace

@@ -47,5 +47,19 @@ Public Class StartTests
                  StartProgram(True)
                  Assert.Equal({"画面定義ファイルが読み込めませんでした。"}, lstMsg)
              End Sub)
+        ' The program itself, as a user starts it (its folder is not the test host's): OK on the
+        ' message ends it, with nothing thrown.
+        Dim strDir = AppDomain.CurrentDomain.BaseDirectory
+        IO.File.Copy(DefinitionFile, IO.Path.Combine(strDir, "INI", IO.Path.GetFileName(DefinitionFile)), True)
+        Dim psi As New ProcessStartInfo("mono", "H2502MT.exe") With {.WorkingDirectory = strDir, .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Using p = Process.Start(psi)
+            Process.Start("timeout", "60 xdotool search --sync --onlyvisible --name ^OK$ mousemove --window %1 10 10 click 1").WaitForExit()
+            Dim blnEnded = p.WaitForExit(60000)
+            If Not blnEnded Then p.Kill()
+            Assert.True(blnEnded, "The program did not end.")
+            Assert.DoesNotContain("Exception", p.StandardOutput.ReadToEnd() & p.StandardError.ReadToEnd())
+            Assert.Equal(0, p.ExitCode)
+        End Using
+        IO.File.Delete(IO.Path.Combine(strDir, "INI", IO.Path.GetFileName(DefinitionFile)))
     End Sub
 End Class
