@@ -12,8 +12,8 @@ Namespace My
         ''' would still run the rest of Load and Shown on the objects FormClosed has released.
         ''' </summary>
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As ApplicationServices.StartupEventArgs) Handles Me.Startup
-            AddHandler gFrmプリント範囲.HandleDestroyed, Sub() Global.H2502MT.mFrmH2502MT.Enabled = True
             Dim frmHost = Global.H2502MT.mFrmH2502MT
+            AddHandler gFrmプリント範囲.HandleDestroyed, Sub() frmHost.Enabled = True
             Dim subEnd As FormClosedEventHandler = Sub(s, ev)
                                                        End
                                                    End Sub

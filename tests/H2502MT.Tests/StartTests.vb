@@ -50,7 +50,8 @@ Public Class StartTests
         ' The program itself, as a user starts it (its folder is not the test host's): OK on the
         ' message ends it, with nothing thrown.
         Dim strDir = AppDomain.CurrentDomain.BaseDirectory
-        IO.File.Copy(DefinitionFile, IO.Path.Combine(strDir, "INI", IO.Path.GetFileName(DefinitionFile)), True)
+        Dim strFile = IO.Path.Combine(strDir, "INI", IO.Path.GetFileName(DefinitionFile))
+        IO.File.Copy(DefinitionFile, strFile, True)
         Dim psi As New ProcessStartInfo("mono", "H2502MT.exe") With {.WorkingDirectory = strDir, .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         Using p = Process.Start(psi)
             Process.Start("timeout", "60 xdotool search --sync --onlyvisible --name ^OK$ mousemove --window %1 10 10 click 1").WaitForExit()
@@ -60,6 +61,6 @@ Public Class StartTests
             Assert.DoesNotContain("Exception", p.StandardOutput.ReadToEnd() & p.StandardError.ReadToEnd())
             Assert.Equal(0, p.ExitCode)
         End Using
-        IO.File.Delete(IO.Path.Combine(strDir, "INI", IO.Path.GetFileName(DefinitionFile)))
+        IO.File.Delete(strFile)
     End Sub
 End Class
