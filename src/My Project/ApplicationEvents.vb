@@ -24,5 +24,16 @@ Namespace My
                                          frmHost.Enabled = False
                                      End Sub
         End Sub
+
+        ''' <summary>
+        ''' The analysis screen is shown with ShowDialog and never disposed, and Mono makes it the owner
+        ''' of a message box shown on it. As the process ends Mono finalizes the leftover forms in no
+        ''' fixed order, and an owner whose fonts are already finalized, laid out again as its owned form
+        ''' leaves it, threw a GDI+ exception (exit code 255). It is disposed here, while its fonts are
+        ''' still alive; that releases its owned forms too.
+        ''' </summary>
+        Private Sub MyApplication_Shutdown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shutdown
+            gFrm分析表示.Dispose()
+        End Sub
     End Class
 End Namespace
