@@ -306,6 +306,8 @@ Public Class FrmH2502MT_分析表示
                 ' dialog itself is not in it.
                 refFrmRptPrint.Bmp = GetScreenImage()
                 refFrmRptPrint.ShowDialog()
+                refFrmRptPrint.Bmp.Dispose()
+                refFrmRptPrint.Dispose()
                 refFrmRptPrint = Nothing
 
 
@@ -837,9 +839,11 @@ Public Class FrmH2502MT_分析表示
                 ' horizontal one, matching the screen labels.
                 strCSVString = strCSVString & FncRANK_Nmae(1, CInt(dtrPrint("T_RANKU"))) & ","
                 strCSVString = strCSVString & FncRANK_Nmae(2, CInt(dtrPrint("Y_RANKU"))) & ","
-                strCSVString = strCSVString & CStr(dtrPrint("HINBAN")) & ","
-                strCSVString = strCSVString & CStr(dtrPrint("NAME")) & ","
-                strCSVString = strCSVString & CStr(dtrPrint("MNAME")) & ","
+                ' The text columns are quoted, with their quote marks doubled, so that a comma or a
+                ' quote mark in a name stays inside its column.
+                strCSVString = strCSVString & """" & CStr(dtrPrint("HINBAN")).Replace("""", """""") & ""","
+                strCSVString = strCSVString & """" & CStr(dtrPrint("NAME")).Replace("""", """""") & ""","
+                strCSVString = strCSVString & """" & CStr(dtrPrint("MNAME")).Replace("""", """""") & ""","
                 ' These columns go through CInt, so they must be non-null and fit in Int32; only
                 ' Z_UKEI uses CLng. CInt rounds halves to even, so 2.5 is written as 2.
                 strCSVString = strCSVString & Format(CInt(dtrPrint("S_KOSU")), "#0") & ","

@@ -220,6 +220,9 @@ Public Class mFrmH2502MT
         ' This must run before the system lookup and before Shown, which copies the parsed
         ' definitions to the range form.
         subXml_画面定義_Read()
+        ' A definition file that does not parse has closed the form, and FormClosed has released
+        ' the objects used below.
+        If gobjCommDB Is Nothing Then Exit Sub
 
         ' Add 2006/08/21　st
         gobjSystm.subシステム_Clear_All()
@@ -456,7 +459,7 @@ Public Class mFrmH2502MT
     ''' <summary>
     ''' Looks for the definition file in the system directory when gintSYS_TYPE is 1, then in the
     ''' application path. A missing file is created from the built-in defaults. A file that fails to
-    ''' load or parse shows a message and requests Close, and Load carries on after this returns.
+    ''' load or parse shows a message and requests Close, and Load stops after this returns.
     ''' </summary>
     Private Sub subXml_画面定義_Read()
         Dim Exception As Exception
@@ -1279,10 +1282,11 @@ Public Class mFrmH2502MT
                 Dim decA_KIN As Decimal
                 decA_KIN = decUKIN - decDKEI
                 rowFind("A_KIN") = decA_KIN
-                ' When profit or sales is not positive, A_RITU is left as it was, which is 0 for a
-                ' new row.
+                ' When profit or sales is not positive, A_RITU is 0.
                 If decA_KIN > 0 And decUKIN > 0 Then
                     rowFind("A_RITU") = decA_KIN / decUKIN * 100
+                Else
+                    rowFind("A_RITU") = 0
                 End If
 
             Case 3

@@ -9,7 +9,7 @@ Namespace My
         ''' shows message 90 and asks Close, and Mono went on to Shown. The host is enabled for its Load,
         ''' so that this Close takes effect (FormClosed saves the settings and closes the database);
         ''' then the program ends at once, as Load ends it when the common start fails, since Mono
-        ''' would still run the rest of Load and Shown on the objects FormClosed has released.
+        ''' would still go on to Shown with the objects FormClosed has released.
         ''' </summary>
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As ApplicationServices.StartupEventArgs) Handles Me.Startup
             Dim frmHost = Global.H2502MT.mFrmH2502MT

@@ -73,14 +73,19 @@ Public Class OutputTests
     <Fact>
     Public Sub F8_Csv_WritesTitleColumnsAndTheSelectedRows()
         Dim objCommDB As New TestCommDB With {.strFile = IO.Path.Combine(IO.Path.GetTempPath(), "h2502mt-test")}
-        OnAnalysis(Sub(a) a.CntFP1.cntFkey_Down_Chk(8), objCommDB)
+        OnAnalysis(Sub(a)
+                       gdtbMain.Select("HINBAN = 'B-003'")(0)("NAME") = "スカート, ""M"""
+                       a.CntFP1.cntFkey_Down_Chk(8)
+                   End Sub, objCommDB)
         Dim strLines = IO.File.ReadAllLines(objCommDB.strFile & ".CSV", Text.Encoding.GetEncoding("Shift_JIS"))
         Assert.Equal("品番ＡＢＣＺ分析(H2502MT)", strLines(0))
         Assert.Equal("縦ランク(売上数),横ランク(売上額),品番,品番名称,ブランド,仕入数量,仕入金額,売上数量,売上金額,粗利益率,粗利益額,在庫数量,在庫金額,", strLines(1))
         Assert.Equal(7, strLines.Length)
         ' A-001: bought 80 (160000), sold 100 (200000, cost 100000), stock 40 + 160 - 180 = 20.
-        Assert.Contains("A,a,A-001,Ｔシャツ白,ブランドＡ,80,160000,100,200000,50.00,100000,20,40000,", strLines)
-        Assert.Equal(strSelected.OrderBy(Function(s) s), strLines.Skip(2).Select(Function(l) l.Split(","c)(2)).OrderBy(Function(s) s))
+        Assert.Contains("A,a,""A-001"",""Ｔシャツ白"",""ブランドＡ"",80,160000,100,200000,50.00,100000,20,40000,", strLines)
+        ' A comma or a quote mark in a name stays inside its quoted column.
+        Assert.Contains(",""B-003"",""スカート, """"M"""""",""ブランドＢ"",", strLines.Single(Function(l) l.Contains("B-003")))
+        Assert.Equal(strSelected.OrderBy(Function(s) s), strLines.Skip(2).Select(Function(l) l.Split(","c)(2).Trim(""""c)).OrderBy(Function(s) s))
         Assert.Equal(IO.Path.GetTempPath().TrimEnd("/"c), gstrIniCSV_WRITE_PATHLast)
     End Sub
 

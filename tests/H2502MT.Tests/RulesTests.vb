@@ -72,6 +72,11 @@ Public Class RulesTests
                  Dim row = gdtbMain.Rows(0)
                  Assert.Equal({10D, 10D, 2000D, 600D, 30D, "Ｔシャツ白", "ブランドＡ", 10},
                               {row("S_KOSU"), row("U_KOSU"), row("U_URKEI"), row("A_KIN"), row("A_RITU"), row("NAME"), row("MNAME"), row("BUMON")})
+                 ' A loss that turns the merged profit negative leaves no rate.
+                 dtb.Rows.Clear()
+                 dtb.Rows.Add(101, 501, "A-001", 0, 0, 0, 1, 1000, 0)
+                 CallPrivate(frm, "subdtbData_To_dtbMain_Syori", 2)
+                 Assert.Equal({-400D, 0D}, {row("A_KIN"), row("A_RITU")})
                  ' With the switch at 1 the stages key on the supplier and name it.
                  gintSwitchMakerSiire = 1
                  CallPrivate(frm, "subdtbData_To_dtbMain_Syori", 1)
