@@ -1,4 +1,4 @@
-''' <summary>Jobs 2, 3, 4, 5 and 8: the criteria screen.</summary>
+''' <summary>The criteria screen: entry, free selection, F3 中止, Shift+F1 担当者, Shift+F5 設定 and validation.</summary>
 Public Class CriteriaTests
 
     Private Shared Function Hinbans() As String()

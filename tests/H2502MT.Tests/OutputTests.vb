@@ -1,4 +1,4 @@
-''' <summary>Jobs 10-16: the outputs of the analysis screen for the zones selected after a November run.</summary>
+''' <summary>The outputs of the analysis screen (F5 to F9, F12) for the zones selected after a November run.</summary>
 Public Class OutputTests
     ' Zones 1 (A-001, B-003) and 11 (C-001, B-002, C-002) of the November run.
     Private Shared ReadOnly strSelected() As String = {"A-001", "B-003", "C-001", "B-002", "C-002"}

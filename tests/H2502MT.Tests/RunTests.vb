@@ -1,4 +1,4 @@
-''' <summary>Jobs 6, 7, 10 and 17: F12 実行, F9 再分析, the analysis screen; the rules they rest on.</summary>
+''' <summary>F12 実行, F9 再分析, the analysis screen and F1 戻る; the rules they rest on.</summary>
 Public Class RunTests
 
     ' November 2026 (月次, 2026/11/30), sales quantity by vertical axis, sales amount by horizontal:

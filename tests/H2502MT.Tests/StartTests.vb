@@ -1,4 +1,4 @@
-''' <summary>Job 1 (start), job 9 (exit) and the definition file that does not parse.</summary>
+''' <summary>The start, F1 終了 and the definition file that does not parse.</summary>
 Public Class StartTests
 
     <Fact>
