@@ -13,13 +13,18 @@ Public Class OutputTests
                               End Sub, objCommDB))
     End Sub
 
-    Private Shared Function PrintJobs() As Integer
-        Dim psi As New ProcessStartInfo("lpstat", "-W all -o") With {.RedirectStandardOutput = True, .UseShellExecute = False}
+    ''' <summary>The standard output of a tool run to its end.</summary>
+    Private Shared Function ToolOutput(ByVal strTool As String, ByVal strArgs As String) As String
+        Dim psi As New ProcessStartInfo(strTool, strArgs) With {.RedirectStandardOutput = True, .UseShellExecute = False}
         Using p = Process.Start(psi)
             Dim strOut = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
-            Return strOut.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+            Return strOut
         End Using
+    End Function
+
+    Private Shared Function PrintJobs() As Integer
+        Return ToolOutput("lpstat", "-W all -o").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
     End Function
 
     <Fact>
@@ -58,11 +63,7 @@ Public Class OutputTests
         Dim objCommDB As New TestCommDB With {.strFile = IO.Path.Combine(IO.Path.GetTempPath(), "h2502mt-test")}
         IO.File.Delete(objCommDB.strFile & ".PDF")
         OnAnalysis(Sub(a) a.CntFP1.cntFkey_Down_Chk(7), objCommDB)
-        Dim psi As New ProcessStartInfo("pdftotext", objCommDB.strFile & ".PDF -") With {.RedirectStandardOutput = True, .UseShellExecute = False}
-        Dim strText As String
-        Using p = Process.Start(psi)
-            strText = p.StandardOutput.ReadToEnd()
-        End Using
+        Dim strText = ToolOutput("pdftotext", objCommDB.strFile & ".PDF -")
         For Each strHinban In strSelected
             Assert.Contains(strHinban, strText)
         Next
